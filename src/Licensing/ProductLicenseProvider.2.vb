@@ -73,7 +73,7 @@ Namespace Licensing
                 End If
                 ' The last segment gets no trailing separator.
                 If useDrive Then
-                    Dim driveHash As Byte() = ResourceHost.StringTable.ComputeHash(Encoding.Unicode.GetBytes(GetDriveId()))
+                    Dim driveHash As Byte() = ResourceHost.StringTable.ComputeHash(Encoding.Unicode.GetBytes(GetDeviceId()))
                     code &= driveHash(3).ToString(ResourceHost.StringTable.GetString(29466))
                     code &= driveHash(11).ToString(ResourceHost.StringTable.GetString(29466))
                 Else

@@ -14,6 +14,10 @@ Namespace Licensing
             Friend Shared VariantKey As String
 
             Friend Shared ActivationLimitKey As String
+
+            Friend Shared DateKey As String
+
+            Friend Shared CountKey As String
         End Class
 
         Private providerState As UInteger = 1UI
@@ -110,8 +114,6 @@ Namespace Licensing
             Return ClientId
         End Function
 
-        Private Const BitFlag30 As UInteger = &H40000000UI
-        Private Const BitFlag31 As UInteger = &H80000000UI
 
 
         Friend Shared Function WriteSecureFile(ByVal fileName As String, ByVal streamName As String, ByVal contents As String) As UInteger

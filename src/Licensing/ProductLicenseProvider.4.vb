@@ -78,6 +78,7 @@ Partial Friend Class ProductLicenseProvider
         Friend ShowDialog As Boolean
         Friend AutoRenew As Boolean
         Friend RequireNetwork As Boolean
+        Friend UseLimit As Boolean
 
         Friend Salt As String = ""
         Friend UseChecksum As Boolean = True

@@ -281,7 +281,10 @@ Namespace Licensing
 
             Private Const BlockTypePublic As Integer = 1 ' &H1
             Private Const BlockTypeEncrypt As Integer = 2 ' &H2
-            Friend Shared Sha1DigestPrefix As Byte()
+            ''' <summary>
+            ''' The DigestInfo prefix of an MD5 hash, with byte 13 zeroed as VerifySignature compares it.
+            ''' </summary>
+            Friend Shared Sha1DigestPrefix As Byte() = New Byte() {&H30, &H20, &H30, &HC, &H6, &H8, &H2A, &H86, &H48, &H86, &HF7, &HD, &H2, &H0, &H5, &H0, &H4, &H10}
             Friend _keySizeBytes As Integer
             Friend _modulus As BigNumber
             Friend _exponent As BigNumber
@@ -434,6 +437,37 @@ Namespace Licensing
                 End While
 
                 Return False
+            End Function
+
+            Public Function VerifyData(data As Byte(), signature As Byte()) As Boolean
+                Return Me.VerifySignature(ResourceHost.StringTable.ComputeHash(data), signature)
+            End Function
+
+            ''' <summary>
+            ''' Reads the Base64 value of the element the reader stands on when its name is the expected
+            ''' one.
+            ''' </summary>
+            Friend Shared Function ReadParameter(reader As System.Xml.XmlTextReader, name As String, expected As String, ByRef target As BigNumber) As Boolean
+                If name <> expected Then Return False
+                target = New BigNumber(Convert.FromBase64String(reader.ReadElementString()))
+                Return True
+            End Function
+
+            Friend Shared Function CompareBytes(a As Byte(), aOffset As Integer, b As Byte(), bOffset As Integer, count As Integer) As Boolean
+                For i As Integer = 0 To count - 1
+                    If a(aOffset + i) <> b(bOffset + i) Then Return False
+                Next
+                Return True
+            End Function
+
+            ''' <summary>
+            ''' Left-pads a big-endian number with zero bytes to the key size.
+            ''' </summary>
+            Friend Shared Function PadToLength(data As Byte(), length As Integer) As Byte()
+                If data.Length >= length Then Return data
+                Dim result As Byte() = New Byte(length - 1) {}
+                Array.Copy(data, 0, result, length - data.Length, data.Length)
+                Return result
             End Function
         End Class
 

@@ -227,5 +227,155 @@ Partial Friend Class ProductLicenseProvider
         Return String.Format(ResourceHost.StringTable.GetString(27772), contextName, Type.GetTypeFromHandle(Global.Reflection.MetadataResolver.ResolveTypeHandle(33554487)).Assembly.GetName().Name & ResourceHost.StringTable.GetString(27766) & message)
     End Function
 
+    ''' <summary>
+    ''' Works out the licence status from the licence file that the host finds beside the program:
+    ''' none gives status 0, a file whose signature does not verify gives LicenseFileNotFound, and a
+    ''' verified one is read and its machine hash compared with this machine's. Only a licensed check
+    ''' returns a License.
+    ''' </summary>
+    Private Function ValidateLicense(context As LicenseContext, licensedType As Type, instance As Object, allowExceptions As Boolean, flag1 As Boolean, flag2 As Boolean, flag3 As Boolean, text1 As String, text2 As String, data As Byte(), flag4 As Boolean, flag5 As Boolean, flag6 As Boolean) As License
+        Dim host As LicensingHost.LicenseHost = LicensingHost.LicenseHost.GetInstance()
+        IsLicensed = False
+        Dim licenseBytes As Byte() = host.GetLicenseBytes()
+        If licenseBytes Is Nothing Then
+            host.SetStatus(0)
+            Return Nothing
+        End If
+        Dim options As New LicenseOptions()
+        Dim state As New LicenseData()
+        Dim verified As Boolean = False
+        Try
+            ' The signed data after the signature is the encrypted licence text.
+            If options.VerifySignature(licenseBytes) Then
+                Dim signatureLength As Integer = BitConverter.ToInt32(licenseBytes, 0)
+                verified = state.TryLoad(Encoding.ASCII.GetString(licenseBytes, 4 + signatureLength, licenseBytes.Length - 4 - signatureLength), SecretKey, IvBytes)
+            End If
+        Catch
+        End Try
+        If Not verified Then
+            host.SetStatus(IntelliLock.Licensing.LicenseStatus.LicenseFileNotFound)
+            Return Nothing
+        End If
+        Dim machineCode As String = BuildActivationCode(IsFlagAlphaSet(), IsFlagBetaSet(), IsFlagGammaSet(), IsFlagDeltaSet(), IsFlagEpsilonSet(), IsFlagZetaSet(), True)
+        If state.MachineHash <> BitConverter.ToUInt64(ResourceHost.StringTable.ComputeHash(Encoding.Unicode.GetBytes(machineCode)), 0) Then
+            host.SetStatus(IntelliLock.Licensing.LicenseStatus.HardwareNotMatched)
+            Return Nothing
+        End If
+        CurrentSession = options
+        IsLicensed = True
+        host.SetStatus(IntelliLock.Licensing.LicenseStatus.Licensed)
+        Return New PendingLicense(Me, machineCode)
+    End Function
+
+    ''' <summary>
+    ''' Keeps the licence state, encrypted as it is stored, after the expiry timers change it.
+    ''' </summary>
+    Friend Shared Sub SaveState(state As LicenseData, licenseType As Type, save As Boolean, data As Byte())
+        If save Then
+            CachedBlob = Encoding.Unicode.GetBytes(state.Encrypt(SecretKey, IvBytes))
+        End If
+    End Sub
+
+    Friend Shared Sub ShowMessage(message As String)
+        MessageBox.Show(message)
+    End Sub
+
+    ''' <summary>
+    ''' The first six characters of the owner code switch the hardware parts on ("1") or off, in the
+    ''' order of the flags.
+    ''' </summary>
+    Friend Shared Sub ApplyOwnerCode(ownerCode As String, ByRef useProcessor As Boolean, ByRef useEthernet As Boolean, ByRef useBaseBoard As Boolean, ByRef useNic As Boolean, ByRef useUuid As Boolean, ByRef useDrive As Boolean)
+        useProcessor = ownerCode(0) = "1"c
+        useEthernet = ownerCode(1) = "1"c
+        useBaseBoard = ownerCode(2) = "1"c
+        useNic = ownerCode(3) = "1"c
+        useUuid = ownerCode(4) = "1"c
+        useDrive = ownerCode(5) = "1"c
+    End Sub
+
+    Friend Shared Function GetContextDescription(context As LicenseContext) As String
+        If context Is Nothing Then Return String.Empty
+        Return context.UsageMode.ToString()
+    End Function
+
+    ''' <summary>
+    ''' Keeps the main window disabled while an expired licence's message is up.
+    ''' </summary>
+    Friend Class ReminderTimerHolder
+        Friend Shared ReminderTimer As System.Threading.Timer
+
+        Friend Sub OnTick(state As Object)
+            Try
+                EnableWindow(Process.GetCurrentProcess().MainWindowHandle, False)
+            Catch
+            End Try
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' IP_ADAPTER_INFO as GetAdaptersInfo fills it, as far as the adapter address.
+    ''' </summary>
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Ansi)>
+    Friend Structure AdapterInfoList
+        Friend [Next] As IntPtr
+        Friend ComboIndex As Integer
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=260)>
+        Friend AdapterName As String
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=132)>
+        Friend Description As String
+        Friend AddressLength As UInteger
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=8)>
+        Friend Address As Byte()
+    End Structure
+
+    ''' <summary>
+    ''' An unsigned big-endian number over BigInteger, for the RSA transforms of LicenseKeyTable.
+    ''' </summary>
+    Friend Class BigNumber
+        Private ReadOnly _value As Numerics.BigInteger
+
+        Friend Sub New(ByVal bigEndian As Byte())
+            Dim littleEndian As Byte() = New Byte(bigEndian.Length) {}
+            For i As Integer = 0 To bigEndian.Length - 1
+                littleEndian(i) = bigEndian(bigEndian.Length - 1 - i)
+            Next
+            _value = New Numerics.BigInteger(littleEndian)
+        End Sub
+
+        Private Sub New(ByVal value As Numerics.BigInteger)
+            _value = value
+        End Sub
+
+        Friend Function GetBytes() As Byte()
+            Dim littleEndian As Byte() = _value.ToByteArray()
+            Dim length As Integer = littleEndian.Length
+            While length > 1 AndAlso littleEndian(length - 1) = 0
+                length -= 1
+            End While
+            Dim bigEndian As Byte() = New Byte(length - 1) {}
+            For i As Integer = 0 To length - 1
+                bigEndian(i) = littleEndian(length - 1 - i)
+            Next
+            Return bigEndian
+        End Function
+
+        Friend Function ModPow(ByVal exponent As BigNumber, ByVal modulus As BigNumber) As BigNumber
+            Return New BigNumber(Numerics.BigInteger.ModPow(_value, exponent._value, modulus._value))
+        End Function
+
+        Public Shared Operator >=(ByVal a As BigNumber, ByVal b As BigNumber) As Boolean
+            Return a._value >= b._value
+        End Operator
+
+        Public Shared Operator <=(ByVal a As BigNumber, ByVal b As BigNumber) As Boolean
+            Return a._value <= b._value
+        End Operator
+    End Class
+
+    Friend Class UsageCounter
+        Friend Count As Integer
+        Friend Limit As Integer
+    End Class
+
 End Class
 End Namespace

@@ -46,7 +46,7 @@ Public Class clsIntelliLockLicense
 
     Public Sub DisplayHardwareKey()
         GetValidationCode()
-        illAboutBox.Show()
+        illAboutBox.ShowDialog()
     End Sub
 
     Public Function GetValidationCode() As String

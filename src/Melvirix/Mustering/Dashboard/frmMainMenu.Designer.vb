@@ -77,7 +77,7 @@ Partial Class frmMainMenu
         Me.llSettings.TabIndex = 5
         Me.llSettings.TabStop = True
         Me.llSettings.Text = "Settings"
-        Me.llSettings.Visible = False
+        Me.llSettings.Visible = True
         '
         'btnObservations
         '

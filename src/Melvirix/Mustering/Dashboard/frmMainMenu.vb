@@ -1,4 +1,4 @@
-Imports RenleTro.Logger
+Imports NorthernApex.Logger
 
 Namespace Melvirix.Mustering.Dashboard
 Public Class frmMainMenu
@@ -79,7 +79,7 @@ Public Class frmMainMenu
     Private Sub llSettings_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles llSettings.LinkClicked
         Try
             ' This value is compared as an already hashed string, so it must hold the output of
-            ' EncryptStringSHA256, not plain text.
+            ' EncryptStringHMACSHA256AsBase64, as frmOptions stores it, not plain text.
             Dim passwd As String = App.Configuration.InstalledResourceCode
 
             If Not CheckPasswordEntry(passwd) Then
@@ -96,7 +96,7 @@ Public Class frmMainMenu
 
 
     ''' <summary>
-    ''' Returns True only when the entered text, hashed with Security.EncryptStringSHA256, equals
+    ''' Returns True only when the entered text, hashed with EncryptStringHMACSHA256AsBase64, equals
     ''' the stored value; cancel, mismatch or any exception all give False. Cancelled is set True
     ''' only when the dialog is closed without OK.
     ''' </summary>
@@ -107,7 +107,7 @@ Public Class frmMainMenu
             Using frmEP As New frmEnterPassword
 
                 If frmEP.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    If Security.EncryptStringSHA256(frmEP.Password) = EncryptedValidPassword Then
+                    If NorthernApex.Utility.Security.EncryptStringHMACSHA256AsBase64(frmEP.Password, "YOUR_HMAC_KEY") = EncryptedValidPassword Then
                         isValid = True
 
                     Else

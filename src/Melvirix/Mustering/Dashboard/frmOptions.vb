@@ -20,7 +20,7 @@ Public Class frmOptions
         lblVersion.Text = String.Format(lblVersion.Tag.ToString, My.Application.Info.Version.ToString)
 
         For Each page As Control In tbcPanels.TabPages
-            page.Enabled = _viewOnly
+            page.Enabled = Not _viewOnly
         Next
 
         ' Cleared before the first highlight so the same-page check in ActivateTabPage does not
@@ -97,7 +97,7 @@ Public Class frmOptions
         If Not mValidator.IsControlValid(txtCoreEndPointName) Then
             BigMessageBox.Show("Core Endpoint Name must be supplied.", "Configuration Incomplete",
                           MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(0, MessageBoxOptions))
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRFIDReader")
             txtCoreEndPointName.Select()
             ValidateSettings = False
         Else
