@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Answers the windows that the code under test opens while it runs: message boxes are read and
-''' closed, every other new form goes to the next handler (or is closed when none is left).
+''' Answers the modal windows that the code under test opens while it runs: message boxes are read
+''' and closed, every other new one goes to the next handler (or is closed when none is left).
 ''' </summary>
 Friend Class DialogDriver
     Implements IDisposable
@@ -24,7 +24,7 @@ Friend Class DialogDriver
 
     Private Sub OnTick(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If _seen.Contains(f) OrElse Not f.Visible Then Continue For
+            If _seen.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
             _seen.Add(f)
             Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             If text IsNot Nothing Then
