@@ -1,6 +1,7 @@
 Imports ClosedXML.Excel
 Imports Melvirix.Mustering.Dashboard
 
+<Collection(ConfigFileCollection.Name)>
 Public Class DatabaseTests
     Implements IClassFixture(Of GalaxyTrackFixture)
 

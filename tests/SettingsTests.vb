@@ -3,8 +3,10 @@ Imports Melvirix.Mustering.Dashboard
 Imports NorthernApex.Logger
 
 ''' <summary>
-''' Each test starts from the configuration file as it was and puts it back afterwards.
+''' Each test starts from the configuration as it stands, written to the file, and puts that file back
+''' afterwards; ConfigFileGuard puts back the file that the run found.
 ''' </summary>
+<Collection(ConfigFileCollection.Name)>
 Public Class SettingsTests
     Implements IDisposable
 
