@@ -22,9 +22,10 @@ Public Class DBManager
 
 
         ' Widens the range to whole days. A begin of 14:20 becomes 00:00:00 that day, and the end
-        ' becomes 23:59:59 of its day, so a single-day query covers that day only.
+        ' becomes 23:59:59.997 of its day, the last time a datetime column holds, so a single-day
+        ' query covers that whole day only.
         Dim GateInDate As DateTime = New Date(Begin_Dte.Year, Begin_Dte.Month, Begin_Dte.Day)
-        Dim GateOutDate As DateTime = New Date(End_Dte.Year, End_Dte.Month, End_Dte.Day, 23, 59, 59)
+        Dim GateOutDate As DateTime = New Date(End_Dte.Year, End_Dte.Month, End_Dte.Day, 23, 59, 59, 997)
 
         Dim localRow As dsGalaxyTrack.ObservationDataRow = Nothing
         Dim observationResultDT As dsGalaxyTrack.ObservationDataDataTable = Nothing

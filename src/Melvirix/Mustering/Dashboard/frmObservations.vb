@@ -132,8 +132,10 @@ Public Class frmObservations
             End If
 
         Catch ex As Exception
-            ' Rows added before the exception stay in the grid, and the user is not told.
+            ' Rows added before the exception stay in the grid, and the user is told that the list
+            ' is incomplete.
             AppLogger.LogMsg(LogLevel.Error, "Populate Grid", ex.Message)
+            BigMessageBox.Show("Populate Grid failed, the list is incomplete: " & ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(0, MessageBoxOptions))
         End Try 'end try - all context
     End Sub
 

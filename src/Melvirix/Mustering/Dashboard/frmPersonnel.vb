@@ -47,8 +47,8 @@ Public Class frmPersonnel
     End Sub
 
     ''' <summary>
-    ''' Copies the rows returned by GetPersonnel into PersonnelData. Errors are only logged, so a
-    ''' failure partway through leaves the rows added so far in the grid.
+    ''' Copies the rows returned by GetPersonnel into PersonnelData. A failure partway through
+    ''' leaves the rows added so far in the grid, and is logged and shown as an incomplete list.
     ''' </summary>
     Private Sub BindPersonnellist()
         Try
@@ -100,6 +100,7 @@ Public Class frmPersonnel
             End If
         Catch ex As Exception
             AppLogger.LogMsg(LogLevel.WARN, "BindPersonnellist :{0}", ex.Message)
+            NorthernApex.Windows.Forms.BigMessageBox.Show("Reading personnel failed, the list is incomplete: " & ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(0, MessageBoxOptions))
         End Try
 
     End Sub
